@@ -4,8 +4,17 @@ Imports System.Net.Http
 Public Module Site
     Private ReadOnly Client As New HttpClient With {.BaseAddress = New Uri(If(Environment.GetEnvironmentVariable("SITE"), "http://127.0.0.1:8080/"))}
 
+    Sub New()
+        ' As a browser does: skinning_editor reads the user agent.
+        Client.DefaultRequestHeaders.UserAgent.ParseAdd("Mozilla/5.0 (X11; Linux x86_64)")
+    End Sub
+
     Public Function GetPage(ByVal path As String) As String
-        Return Client.GetStringAsync(path).Result
+        Return Send(New HttpRequestMessage(HttpMethod.Get, path))
+    End Function
+
+    Public Function Send(ByVal request As HttpRequestMessage) As String
+        Return Client.SendAsync(request).Result.EnsureSuccessStatusCode().Content.ReadAsStringAsync().Result
     End Function
 
     ''' <summary>Posts the form fields given as name, value pairs.</summary>
@@ -14,7 +23,6 @@ Public Module Site
         For i = 0 To fields.Length - 1 Step 2
             pairs.Add(New KeyValuePair(Of String, String)(fields(i), fields(i + 1)))
         Next
-        Dim response = Client.PostAsync(path, New FormUrlEncodedContent(pairs)).Result
-        Return response.EnsureSuccessStatusCode().Content.ReadAsStringAsync().Result
+        Return Send(New HttpRequestMessage(HttpMethod.Post, path) With {.Content = New FormUrlEncodedContent(pairs)})
     End Function
 End Module

@@ -1,5 +1,7 @@
 @Using Html.BeginForm()
-    If Model IsNot Nothing Then
+    If Model IsNot Nothing AndAlso Model = "" Then
+        @Html.TextBox("SelectType")
+    ElseIf Model IsNot Nothing Then
         @Html.DropDownList("SelectType", New SelectList(CStr(Model).Split(" "c)))
     End If
     For Each editor As String In {"Editor", "Editor1", "Editor2", "Editor3", "Editor4"}

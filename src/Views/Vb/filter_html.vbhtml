@@ -1,0 +1,1 @@
+@Html.Partial("_Form", "no white black full")

@@ -1,0 +1,1 @@
+@Html.Partial("_Form", "Disabled Paste PasteText PasteWord ConfirmWord")

@@ -1,0 +1,1 @@
+@Html.Partial("_Form", "Administrators Members Guest John Mary Tim")
