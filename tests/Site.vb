@@ -1,8 +1,10 @@
 Imports System.Net.Http
+Imports System.Text.RegularExpressions
 
 ''' <summary>Talks to the site as the README's start command serves it (SITE, else http://127.0.0.1:8080/).</summary>
 Public Module Site
-    Private ReadOnly Client As New HttpClient With {.BaseAddress = New Uri(If(Environment.GetEnvironmentVariable("SITE"), "http://127.0.0.1:8080/"))}
+    Public ReadOnly Address As New Uri(If(Environment.GetEnvironmentVariable("SITE"), "http://127.0.0.1:8080/"))
+    Private ReadOnly Client As New HttpClient With {.BaseAddress = Address}
 
     Sub New()
         ' As a browser does: skinning_editor reads the user agent.
@@ -24,5 +26,10 @@ Public Module Site
             pairs.Add(New KeyValuePair(Of String, String)(fields(i), fields(i + 1)))
         Next
         Return Send(New HttpRequestMessage(HttpMethod.Post, path) With {.Content = New FormUrlEncodedContent(pairs)})
+    End Function
+
+    ''' <summary>What a page shows as EditorContent, decoded.</summary>
+    Public Function Content(ByVal html As String) As String
+        Return Net.WebUtility.HtmlDecode(Regex.Match(html, "<pre>(.*?)</pre>", RegexOptions.Singleline).Groups(1).Value)
     End Function
 End Module

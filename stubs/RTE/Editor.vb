@@ -5,7 +5,7 @@ Imports System.Text
 Imports System.Web
 Imports System.Web.UI.WebControls
 
-Public Class Editor
+Partial Public Class Editor
     Private Shared ReadOnly RenderedSettings As String() = ("Skin Toolbar ToolbarItems ContentCss ResizeMode ContextMenuMode DesignDocType EnterKeyTag " &
         "PasteMode Language MaxHTMLLength MaxTextLength ShowRulers ShowLinkbar URLType SecurityPolicyFile RenderSupportAjax").Split(" "c)
     Private ReadOnly _context As HttpContext
@@ -48,32 +48,6 @@ Public Class Editor
     Public Sub SetConfig(ByVal name As String, ByVal value As String)
         _config(name) = value
     End Sub
-
-    Public Sub LoadFormData(ByVal html As String)
-        Text = html
-    End Sub
-
-    Public Function ApplyFilter(ByVal html As String) As String
-        Return html
-    End Function
-
-    Public ReadOnly Property PlainText As String
-        Get
-            Return Text
-        End Get
-    End Property
-
-    Public ReadOnly Property BBCode As String
-        Get
-            Return Text
-        End Get
-    End Property
-
-    Public ReadOnly Property XHTML As String
-        Get
-            Return Text
-        End Get
-    End Property
 
     Public Function LoadConfigFile() As ConfigFile
         Return New ConfigFile()
