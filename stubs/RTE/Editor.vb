@@ -11,6 +11,7 @@ Partial Public Class Editor
     Private ReadOnly _context As HttpContext
     Private ReadOnly _name As String
     Private ReadOnly _config As New Dictionary(Of String, String)
+    Private _security As ConfigFile
 
     Public Property ClientFolder As String
     Public Property Text As String = ""
@@ -32,7 +33,7 @@ Partial Public Class Editor
     Public Property ShowRulers As RTEBooleanValue?
     Public Property ShowLinkbar As RTEBooleanValue?
     Public Property URLType As RTEURLType?
-    Public Property SecurityPolicyFile As String
+    Public Property SecurityPolicyFile As String = "default.config"
     Public Property RenderSupportAjax As Boolean?
     Public Property TagBlackList As String
     Public Property TagWhiteList As String
@@ -49,11 +50,19 @@ Partial Public Class Editor
         _config(name) = value
     End Sub
 
+    ' Reads SecurityPolicyFile from the ClientFolder into this editor's security settings.
     Public Function LoadConfigFile() As ConfigFile
-        Return New ConfigFile()
+        _security = New ConfigFile(_context.Server.MapPath(ClientFolder & SecurityPolicyFile))
+        Return _security
     End Function
 
+    ' Sets a property of this editor's security items of a category whose name matches ("*": all).
     Public Sub SetSecurity(ByVal category As String, ByVal name As String, ByVal [property] As String, ByVal value As String)
+        If _security Is Nothing Then LoadConfigFile()
+        For Each item In _security.GetItems(category, False, True).Where(Function(i) name = "*" OrElse i.Name = name)
+            CallByName(item, [property], CallType.Let, value)
+        Next
+        _config(category & [property]) = value
     End Sub
 
     Public Sub MvcInit()

@@ -53,9 +53,20 @@ Public Class ConfigSecurity
     Public Property StoragePath As String
 End Class
 
+' A security policy file: categories of items, each item with its properties.
 Public Class ConfigFile
-    Public Function GetItems(ByVal category As String, ByVal a As Boolean, ByVal b As Boolean) As ConfigSecurity()
-        Throw New NotImplementedException()
+    Private ReadOnly _categories As New Dictionary(Of String, ConfigSecurity())(StringComparer.OrdinalIgnoreCase)
+
+    Friend Sub New(ByVal path As String)
+        For Each category In XDocument.Load(path).Root.<category>
+            _categories(category.@name) = category.<item>.Select(Function(item) New ConfigSecurity With {.Name = item.@name, .StoragePath = item.@StoragePath}).ToArray()
+        Next
+    End Sub
+
+    ' The two flags the controllers pass are not used by this stand-in.
+    Public Function GetItems(ByVal category As String, ByVal flag1 As Boolean, ByVal flag2 As Boolean) As ConfigSecurity()
+        If Not _categories.ContainsKey(category) Then Throw New KeyNotFoundException("The security policy file has no category " & category & ".")
+        Return _categories(category)
     End Function
 End Class
 
