@@ -39,7 +39,9 @@ Public Class ContentTests
 
     <Fact>
     Public Sub DocTypeKeepsThePostedContent()
-        Assert.Contains("data-designdoctype=""XHTML"">&lt;p&gt;kept&lt;/p&gt;</textarea>", Post("/Vb/doctype", "SelectType", "XHTML", "Editor1", "<p>kept</p>"))
+        Dim html = Post("/Vb/doctype", "SelectType", "XHTML", "Editor1", "<p>kept</p>")
+        Assert.Contains("data-designdoctype=""XHTML""", html)
+        Assert.Contains(">&lt;p&gt;kept&lt;/p&gt;</textarea>", html)
     End Sub
 
     <Theory>

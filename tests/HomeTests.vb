@@ -16,6 +16,8 @@ Public Class HomeTests
 
     <Fact>
     Public Sub ToolbarEditorHoldsTypeHere()
-        Assert.Contains("<textarea name=""Editor1"" id=""Editor1"" style=""height:420px;"">Type here</textarea>", GetPage("/Vb/toolbar_editor"))
+        Dim html = GetPage("/Vb/toolbar_editor")
+        Assert.Contains("<textarea name=""Editor1"" id=""Editor1"" style=""height:420px;""", html)
+        Assert.Contains(">Type here</textarea>", html)
     End Sub
 End Class

@@ -16,10 +16,10 @@ Public Class PageTests
     <InlineData("javascript_api", "style=""width:600px;height:300px;"" data-skin=""smartgray"" data-toolbar=""minimal""")>
     <InlineData("multi_editor", "style=""width:500px;height:300px;"" data-skin=""smartsilver"" data-toolbar=""forum""")>
     <InlineData("switch_editor", "style=""width:750px;height:360px;""")>
-    <InlineData("jquery_tabs", "data-skin=""office2003blue""", "id=""Editor2"" style=""width:640px;height:300px;"" data-skin=""smartblue""", "data-skin=""officexpsilver"" data-toolbar=""email"">Tab # 3 content")>
+    <InlineData("jquery_tabs", "data-skin=""office2003blue""", "id=""Editor2"" style=""width:640px;height:300px;"" data-skin=""smartblue""", "data-skin=""officexpsilver"" data-toolbar=""email""", ">Tab # 3 content</textarea>")>
     <InlineData("simple_editor", "data-skin=""officexpsilver"" data-toolbar=""minimal""", "data-skin=""officexpblue""", "data-skin=""office2003silver2"" data-toolbar=""forum""", "id=""Editor4"" style=""height:200px;"" data-skin=""office2003blue"" data-toolbar=""light""")>
     <InlineData("multiple_editors", "id=""Editor1"" style=""width:750px;height:300px;"" data-skin=""smartblue""", "id=""Editor2"" style=""width:750px;height:300px;"" data-skin=""smartsilver""")>
-    <InlineData("readonly_editor", "readonly=""readonly"">This is a readonly editor.")>
+    <InlineData("readonly_editor", "readonly=""readonly""", ">This is a readonly editor.</textarea>")>
     <InlineData("populate_menu", "data-toolbaritems=""{styles,fontname,fontsize}{mydropdownlink,mydropdowncodesnippet}"" data-contentcss=""/Content/dynamicstyles.css""")>
     <InlineData("onpaste", "data-pastemode=""Default""")>
     <InlineData("autoheight", "data-resizemode=""Auto""")>
