@@ -4,7 +4,7 @@ Imports System.Text.RegularExpressions
 ''' <summary>Talks to the site as the README's start command serves it (SITE, else http://127.0.0.1:8080/).</summary>
 Public Module Site
     Public ReadOnly Address As New Uri(If(Environment.GetEnvironmentVariable("SITE"), "http://127.0.0.1:8080/"))
-    Private ReadOnly Client As New HttpClient With {.BaseAddress = Address}
+    Public ReadOnly Client As New HttpClient With {.BaseAddress = Address}
 
     Sub New()
         ' As a browser does: skinning_editor reads the user agent.

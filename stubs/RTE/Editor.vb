@@ -65,9 +65,6 @@ Partial Public Class Editor
         _config(category & [property]) = value
     End Sub
 
-    Public Sub MvcInit()
-    End Sub
-
     Public Function MvcGetString() As String
         Dim sb As New StringBuilder("<textarea name=""" & _name & """ id=""" & _name & """ style=""")
         If Not Width.IsEmpty Then sb.Append("width:" & Width.ToString() & ";")
