@@ -1,0 +1,1 @@
+<p>Sorry, an error occurred while processing your request.</p>
