@@ -665,7 +665,7 @@ Namespace rtedemo.rtedemo.Controllers
             htmlEditor.Text = "Type here"
             Dim themeString As String = Request.QueryString("skin")
 
-            If Request.UserAgent.IndexOf("Mobile") >= 0 Then
+            If Request.UserAgent IsNot Nothing AndAlso Request.UserAgent.IndexOf("Mobile") >= 0 Then
                 themeString = "phonesilver"
             End If
 
@@ -753,9 +753,10 @@ Namespace rtedemo.rtedemo.Controllers
             Dim watermarkImage As New System.Drawing.Bitmap(400, 200, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
             Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(watermarkImage)
                 Dim fStyle As System.Drawing.FontStyle = System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Italic Or System.Drawing.FontStyle.Underline
-                Dim font As New System.Drawing.Font(System.Drawing.FontFamily.GenericMonospace, 26, fStyle)
-                Dim size As System.Drawing.SizeF = g.MeasureString(text, font)
-                g.DrawString(text, font, System.Drawing.Brushes.DarkGreen, watermarkImage.Width - size.Width, watermarkImage.Height - size.Height)
+                Using font As New System.Drawing.Font(System.Drawing.FontFamily.GenericMonospace, 26, fStyle)
+                    Dim size As System.Drawing.SizeF = g.MeasureString(text, font)
+                    g.DrawString(text, font, System.Drawing.Brushes.DarkGreen, watermarkImage.Width - size.Width, watermarkImage.Height - size.Height)
+                End Using
 
             End Using
             Dim w As New ConfigWatermark
