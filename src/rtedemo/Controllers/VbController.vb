@@ -25,7 +25,7 @@ Namespace rtedemo.rtedemo.Controllers
             Dim selectedType = "auto"
             htmlEditor.Height = Unit.Pixel(260)
             If Request.QueryString("mode") <> Nothing Then
-                selectedType = Request.QueryString("mode").ToString()
+                selectedType = Request.QueryString("mode")
             End If
             If Not String.IsNullOrEmpty(selectedType) Then
                 If selectedType = "auto" Then
